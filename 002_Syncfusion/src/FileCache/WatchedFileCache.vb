@@ -32,7 +32,7 @@ Public Partial Class WatchedFileCache
 
 #Region "属性"
     Public Function GetRootPath() As String
-        Return ""
+        Return rootPath
     End Function
 
 
@@ -41,7 +41,7 @@ Public Partial Class WatchedFileCache
     End Function
 
     Public Function GetCount() As Integer
-        Return count
+        Return initialCount
     End Function
 
     Public Sub SetCount(ByVal value As Integer)
