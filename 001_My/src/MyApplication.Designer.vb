@@ -17,6 +17,7 @@ Namespace My
         
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()>  _
         Protected Overrides Sub OnCreateMainForm()
+            Me.MainForm = New Global.Syncfusion.Windows.Forms.Progress.frmProgress(True)
         End Sub
     End Class
 End Namespace
