@@ -18,6 +18,7 @@ Public Class WatchedFileCacheTests
         AddHandler cache.Updated, Sub(p, q) seen.Enqueue("Updated " & p & "|" & q)
         Dim expected As String() = {"Cleared " & kept & "|", "Cleared " & gone & "|", "Loaded " & kept, "Updated " & gone & "|"}
         Try
+            Assert.False(cache.HasChanges())
             cache.Start()
             File.WriteAllText(kept, "")
             File.WriteAllText(gone, "")
@@ -29,6 +30,9 @@ Public Class WatchedFileCacheTests
             Loop
             cache.Stop()
             Assert.Equal(Of String)(expected, expected.Where(Function(x) seen.Contains(x)))
+            Assert.True(cache.HasChanges())
+            cache.Reset()
+            Assert.False(cache.HasChanges())
         Finally
             Directory.Delete(folder, True)
         End Try

@@ -37,7 +37,7 @@ Public Partial Class WatchedFileCache
 
 
     Public Function HasChanges() As Boolean
-        Return includeSubdirectories
+        Return Me.entryCounts.Count > 0
     End Function
 
     Public Function GetCount() As Integer
@@ -64,7 +64,7 @@ Public Partial Class WatchedFileCache
         Me.rootPath = path
         Me.includeSubdirectories = watchSubdirectories
 
-        Me.entryCounts = New Hashtable
+        Me.entryCounts = Hashtable.Synchronized(New Hashtable)
 
         Me.cachedFiles = New Dictionary(Of String, WatchedFileCache.CachedFile)
         Me.timestamps = New Dictionary(Of String, Date)
@@ -73,6 +73,7 @@ Public Partial Class WatchedFileCache
 
 #Region "方法"
     Public Sub Start()
+        If watcher IsNot Nothing Then watcher.Dispose()
         watcher = New IO.FileSystemWatcher(rootPath)
         watcher.IncludeSubdirectories = Me.includeSubdirectories
         ' DirectoryName makes folder creates, deletes and renames raise events too; LastWrite and
@@ -102,6 +103,7 @@ Public Partial Class WatchedFileCache
 
         RemoveHandler watcher.Error, AddressOf OnError
 
+        watcher.Dispose()
         watcher = Nothing
 
     End Sub
