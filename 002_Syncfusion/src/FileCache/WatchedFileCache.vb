@@ -73,7 +73,7 @@ Public Partial Class WatchedFileCache
 
 #Region "方法"
     Public Sub Start()
-        If watcher IsNot Nothing Then watcher.Dispose()
+        If watcher IsNot Nothing Then Me.Stop()
         watcher = New IO.FileSystemWatcher(rootPath)
         watcher.IncludeSubdirectories = Me.includeSubdirectories
         ' DirectoryName makes folder creates, deletes and renames raise events too; LastWrite and
