@@ -13,10 +13,10 @@ Public Class WatchedFileCacheTests
         Dim gone As String = Path.Combine(folder, "gone.txt")
         Dim seen As New Concurrent.ConcurrentQueue(Of String)
         Dim cache As New WatchedFileCache(folder)
-        AddHandler cache.Cleared, Sub(p, q) seen.Enqueue("Cleared " & p & "|" & q)
-        AddHandler cache.Loaded, Sub(p) seen.Enqueue("Loaded " & p)
+        AddHandler cache.Created, Sub(p, q) seen.Enqueue("Created " & p & "|" & q)
+        AddHandler cache.Changed, Sub(p) seen.Enqueue("Changed " & p)
         AddHandler cache.Updated, Sub(p, q) seen.Enqueue("Updated " & p & "|" & q)
-        Dim expected As String() = {"Cleared " & kept & "|", "Cleared " & gone & "|", "Loaded " & kept, "Updated " & gone & "|"}
+        Dim expected As String() = {"Created " & kept & "|", "Created " & gone & "|", "Changed " & kept, "Updated " & gone & "|"}
         Try
             Assert.False(cache.HasChanges())
             cache.Start()

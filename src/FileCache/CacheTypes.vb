@@ -1,9 +1,9 @@
 Namespace FileCache
 
 Public Delegate Sub CacheUpdatedHandler(ByVal path As String, ByVal newPath As String)
-Public Delegate Sub CacheClearedHandler(ByVal path As String, ByVal newPath As String)
+Public Delegate Sub CacheCreatedHandler(ByVal path As String, ByVal newPath As String)
 Public Delegate Sub CacheFailedHandler(ByVal path As String)
-Public Delegate Sub CacheLoadedHandler(ByVal path As String)
+Public Delegate Sub CacheChangedHandler(ByVal path As String)
 Public Delegate Sub CacheExpiredHandler(ByVal path As String)
 Public Delegate Sub CacheRemovedHandler(ByVal path As String)
 Public Delegate Sub CacheRefreshedHandler(ByVal path As String)

@@ -20,9 +20,9 @@ Public Partial Class WatchedFileCache
 
 #Region "事件"
     Public Event Updated As CacheUpdatedHandler
-    Public Event Cleared As CacheClearedHandler
+    Public Event Created As CacheCreatedHandler
     Public Event Failed As CacheFailedHandler
-    Public Event Loaded As CacheLoadedHandler
+    Public Event Changed As CacheChangedHandler
     Public Event Expired As CacheExpiredHandler
     Public Event Removed As CacheRemovedHandler
     Public Event Refreshed As CacheRefreshedHandler
@@ -117,7 +117,7 @@ Public Partial Class WatchedFileCache
     Private Sub OnCreated(ByVal sender As Object, ByVal e As System.IO.FileSystemEventArgs)
         Dim fullPath As String = e.FullPath
 
-        RaiseEvent Cleared(fullPath, "")
+        RaiseEvent Created(fullPath, "")
 
     End Sub
 
@@ -129,18 +129,18 @@ Public Partial Class WatchedFileCache
     End Sub
 
 
-    Private Sub MarkLoaded(ByVal fullPath As String)
+    Private Sub MarkChanged(ByVal fullPath As String)
         ' The indexer adds or overwrites, so repeated Changed events for one path reset it to
         ' initialCount instead of accumulating.
         Me.entryCounts(fullPath) = Me.initialCount
 
-        RaiseEvent Loaded(fullPath)
+        RaiseEvent Changed(fullPath)
     End Sub
 
     Private Sub OnChanged(ByVal sender As Object, ByVal e As System.IO.FileSystemEventArgs)
         Dim fullPath As String = e.FullPath
 
-        Me.MarkLoaded(fullPath)
+        Me.MarkChanged(fullPath)
     End Sub
 
     Private Sub OnRenamed(ByVal sender As Object, ByVal e As System.IO.RenamedEventArgs)

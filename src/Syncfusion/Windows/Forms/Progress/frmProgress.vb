@@ -10,10 +10,10 @@ Public Partial Class frmProgress
 #End Region
 
 #Region "Instance Constructor"
-    Friend Sub New(ByVal dbustate As Boolean)
+    Friend Sub New(ByVal showImage As Boolean)
         InitializeComponent()
         ' False hides the animated image, leaving only a blank white window.
-        Me.circularProgress1.Visible = dbustate
+        Me.circularProgress1.Visible = showImage
     End Sub
 #End Region
 
