@@ -50,7 +50,7 @@ Public Partial Class WatchedFileCache
     End Sub
 
     Public Function GetPolicy() As CacheEntryPolicy
-        Return (policy)
+        Return policy
     End Function
 
 #End Region
@@ -115,16 +115,12 @@ Public Partial Class WatchedFileCache
     End Sub
 
     Private Sub OnCreated(ByVal sender As Object, ByVal e As System.IO.FileSystemEventArgs)
-        Dim fullPath As String = e.FullPath
-
-        RaiseEvent Created(fullPath, "")
+        RaiseEvent Created(e.FullPath, "")
 
     End Sub
 
     Private Sub OnDeleted(ByVal sender As Object, ByVal e As System.IO.FileSystemEventArgs)
-        Dim fullPath As String = e.FullPath
-
-        RaiseEvent Updated(fullPath, "")
+        RaiseEvent Updated(e.FullPath, "")
 
     End Sub
 
@@ -138,16 +134,11 @@ Public Partial Class WatchedFileCache
     End Sub
 
     Private Sub OnChanged(ByVal sender As Object, ByVal e As System.IO.FileSystemEventArgs)
-        Dim fullPath As String = e.FullPath
-
-        Me.MarkChanged(fullPath)
+        Me.MarkChanged(e.FullPath)
     End Sub
 
     Private Sub OnRenamed(ByVal sender As Object, ByVal e As System.IO.RenamedEventArgs)
-        Dim path As String = e.FullPath
-        Dim oldPath As String = e.OldFullPath
-
-        RaiseEvent Updated(oldPath, path)
+        RaiseEvent Updated(e.OldFullPath, e.FullPath)
     End Sub
 
     Private Sub RemoveEntry(ByVal fullPath As String)
